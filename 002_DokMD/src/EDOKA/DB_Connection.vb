@@ -1,0 +1,4 @@
+Namespace EDOKA
+Public Class DB_Connection
+End Class
+End Namespace
