@@ -742,5 +742,24 @@ Public Class clsSpalten
         End Set
     End Property
 
+    ''' <summary>
+    ''' Reads all column settings over the provider's connection, the columns in the order of the
+    ''' fields above.
+    ''' </summary>
+    Public Function SelectAll() As DataTable
+        Dim scmCmdToExecute As New SqlClient.SqlCommand("select * from spalten", cpMainConnectionProvider.scoDBConnection)
+        Dim dtToReturn As New DataTable("spalten")
+        Dim sdaAdapter As New SqlClient.SqlDataAdapter(scmCmdToExecute)
+        Try
+            sdaAdapter.Fill(dtToReturn)
+            Return dtToReturn
+        Catch ex As Exception
+            Throw New Exception("clsSpalten::SelectAll::Error occured." & ex.Message, ex)
+        Finally
+            scmCmdToExecute.Dispose()
+            sdaAdapter.Dispose()
+        End Try
+    End Function
+
 End Class
 End Namespace
