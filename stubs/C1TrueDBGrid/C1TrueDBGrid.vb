@@ -5,6 +5,7 @@ Public Class C1TrueDBGrid
     Inherits DataGridView
 
     Private ReadOnly m_SelectedRows As SelectedRowCollection
+    Private m_DataSource As Object
 
     Public Sub New()
         SelectionMode = DataGridViewSelectionMode.FullRowSelect
@@ -43,9 +44,68 @@ Public Class C1TrueDBGrid
     Public ReadOnly Property PrintInfo As New PrintSettings
 
     ''' <summary>
-    ''' A DataTable is bound directly, so the table name that callers set here is only kept.
+    ''' A DataTable is shown row by row, each grid row holding its DataRow in Tag, and the user's
+    ''' edits, new rows and deletions are written back to the table (Mono's DataGridView fails when
+    ''' the user adds a row to a bound table).
+    ''' </summary>
+    Public Shadows Property DataSource() As Object
+        Get
+            Return m_DataSource
+        End Get
+        Set(ByVal Value As Object)
+            m_DataSource = Value
+            MyBase.Rows.Clear()
+            MyBase.Columns.Clear()
+            Dim table As DataTable = TryCast(Value, DataTable)
+            If table Is Nothing Then Return
+            For Each c As DataColumn In table.Columns
+                MyBase.Columns.Add(c.ColumnName, c.ColumnName)
+            Next
+            For Each r As DataRow In table.Rows
+                If r.RowState <> DataRowState.Deleted Then
+                    MyBase.Rows(MyBase.Rows.Add(r.ItemArray)).Tag = r
+                End If
+            Next
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The table's name, which callers set after DataSource, is only kept.
     ''' </summary>
     Public Shadows Property DataMember As String
+
+    ''' <summary>
+    ''' Mono commits a row that the user adds only after this event, so the rows are written back
+    ''' once the event has passed.
+    ''' </summary>
+    Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+        MyBase.OnCellEndEdit(e)
+        BeginInvoke(New MethodInvoker(AddressOf WriteBack))
+    End Sub
+
+    Private Sub WriteBack()
+        Dim table As DataTable = TryCast(m_DataSource, DataTable)
+        If table Is Nothing Then Return
+        For Each row As DataGridViewRow In DataRows()
+            If row.Tag Is Nothing Then
+                row.Tag = table.Rows.Add()
+            End If
+            Dim dr As DataRow = CType(row.Tag, DataRow)
+            For i As Integer = 0 To table.Columns.Count - 1
+                Dim value As Object = If(row.Cells(i).Value, DBNull.Value)
+                If Not value.Equals(dr(i)) Then
+                    dr(i) = value
+                End If
+            Next
+        Next
+    End Sub
+
+    Protected Overrides Sub OnUserDeletingRow(ByVal e As DataGridViewRowCancelEventArgs)
+        MyBase.OnUserDeletingRow(e)
+        If Not e.Cancel AndAlso TypeOf e.Row.Tag Is DataRow Then
+            CType(e.Row.Tag, DataRow).Delete()
+        End If
+    End Sub
 
     Public Shadows ReadOnly Property SelectedRows() As SelectedRowCollection
         Get
@@ -140,7 +200,7 @@ Public Class ColumnCollection
 End Class
 
 ''' <summary>
-''' A column by name; CellValue reads the named field of the data item bound to a row.
+''' A column by name; CellValue reads the named field of the DataRow that a row shows.
 ''' </summary>
 Public Class Column
     Private ReadOnly m_Grid As C1TrueDBGrid
@@ -152,6 +212,6 @@ Public Class Column
     End Sub
 
     Public Function CellValue(ByVal row As Integer) As Object
-        Return CType(m_Grid.DataRows()(row).DataBoundItem, DataRowView)(m_Name)
+        Return CType(m_Grid.DataRows()(row).Tag, DataRow)(m_Name)
     End Function
 End Class

@@ -1,0 +1,36 @@
+Imports DokMD
+
+Public Class BenutzerTests
+    <Fact>
+    Sub A_user_added_and_saved_is_stored_encrypted_and_there_again_after_a_restart()
+        Dim file As String = IO.Path.Combine(Application.StartupPath, "users.xml")
+        Dim original As String = IO.File.ReadAllText(file)
+        Try
+            Dim main As frmMain = Start(New frmMD)
+            main.BenutzerToolStripMenuItem.PerformClick()
+            Pump()
+            Dim frm As frmBenutzer = main.MdiChildren.OfType(Of frmBenutzer).Single()
+            Dim grid As C1.Win.C1TrueDBGrid.C1TrueDBGrid = frm.DokList
+            grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells(0)
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = "ux9999"
+            grid.EndEdit()
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            Pump()
+            frm.ToolStripButton2.PerformClick()
+            Pump()
+            main.Close()
+
+            Dim saved As String = IO.File.ReadAllText(file)
+            Assert.DoesNotContain("ux9999", saved)
+            Assert.Contains(EncryptText("ux9999", "Selbstanzeigen"), saved)
+
+            Userdata = New DataSet
+            main = Start(New frmMD)
+            Assert.Contains("ux9999", Userdata.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+            main.Close()
+        Finally
+            IO.File.WriteAllText(file, original)
+        End Try
+    End Sub
+End Class
