@@ -4,9 +4,7 @@ Public Class ImportTests
     Private Function ImportPartners(ByVal file As String) As String()
         Dim main As frmMain = Start(New frmMD)
         Dim md As frmMD = main.MdiChildren.OfType(Of frmMD).Single()
-        OnDialog(Sub(d) ChooseFile(d, DataFile(file)))
-        md.Button4.PerformClick()
-        Pump()
+        Import(md.Button4, file)
         ImportPartners = md.ListBox1.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray()
         main.Close()
     End Function

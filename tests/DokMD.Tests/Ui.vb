@@ -41,6 +41,15 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Clicks an import button and picks the file in its dialog.
+    ''' </summary>
+    Sub Import(ByVal button As Button, ByVal file As String)
+        OnDialog(Sub(d) ChooseFile(d, DataFile(file)))
+        button.PerformClick()
+        Pump()
+    End Sub
+
+    ''' <summary>
     ''' Types a file name into an open file dialog and clicks Open.
     ''' </summary>
     Sub ChooseFile(ByVal dialog As Form, ByVal file As String)
@@ -56,6 +65,24 @@ Module Ui
             all.AddRange(AllControls(c))
         Next
         Return all
+    End Function
+
+    ''' <summary>
+    ''' Points the data classes at the database of app.config, as the start does.
+    ''' </summary>
+    Sub Connect()
+        sConnectionString = Configuration.ConfigurationManager.AppSettings("ConnectionString")
+    End Sub
+
+    ''' <summary>
+    ''' The text of a message box, which Mono's MessageBox keeps in a field of its form.
+    ''' </summary>
+    Function MessageText(ByVal box As Form) As String
+        Return box.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(box))).FirstOrDefault(Function(s) s IsNot Nothing AndAlso s <> box.Text)
+    End Function
+
+    Function GridValues(ByVal grid As C1.Win.C1TrueDBGrid.C1TrueDBGrid, ByVal column As String) As String()
+        Return Enumerable.Range(0, grid.Splits(0).Rows.Count).Select(Function(i) grid.Columns(column).CellValue(i).ToString).ToArray()
     End Function
 
     Function DataFile(ByVal name As String) As String
