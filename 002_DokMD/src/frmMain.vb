@@ -28,9 +28,13 @@ Public Class frmMain
         fMehrfachdruck = New frmMehrfachdruck
         fMehrfachdruck.MdiParent = Me
         fMehrfachdruck.InitForm()
+    End Sub
 
+    Private Sub frmMain_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         m_Arbeitsform.MdiParent = Me
+        m_Arbeitsform.Enabled = False
         m_Arbeitsform.Show()
+        m_Arbeitsform.Enabled = True
     End Sub
 
     Private Sub BenutzerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BenutzerToolStripMenuItem.Click

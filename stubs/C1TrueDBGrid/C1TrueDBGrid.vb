@@ -46,7 +46,7 @@ Public Class C1TrueDBGrid
     ''' <summary>
     ''' A DataTable is shown row by row, each grid row holding its DataRow in Tag, and the user's
     ''' edits, new rows and deletions are written back to the table (Mono's DataGridView fails when
-    ''' the user adds a row to a bound table).
+    ''' the user adds a row to a bound table). No row is selected until the user selects one.
     ''' </summary>
     Public Shadows Property DataSource() As Object
         Get
@@ -66,6 +66,7 @@ Public Class C1TrueDBGrid
                     MyBase.Rows(MyBase.Rows.Add(r.ItemArray)).Tag = r
                 End If
             Next
+            ClearSelection()
         End Set
     End Property
 

@@ -69,6 +69,27 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Sub The_partner_picked_in_the_search_dialog_comes_back_to_DokSA()
+        Dim main As frmMain = Start(New DokSA.Form1)
+        Dim sa As DokSA.Form1 = main.MdiChildren.OfType(Of DokSA.Form1).Single()
+        Dim found As String() = Nothing
+        OnDialog(Sub(d)
+                     Dim search As FrmPartnersuche = CType(d, FrmPartnersuche)
+                     search.txtSuche.Text = "Muster"
+                     search.Button1.PerformClick()
+                     found = GridValues(search.DokList, "nrpar00")
+                     search.DokList.CurrentCell = search.DokList.Rows(1).Cells(0)
+                     search.Button2.PerformClick()
+                 End Sub)
+        sa.Button3.PerformClick()
+        Pump()
+        Assert.Equal({"4711", "4714"}, found)
+        Assert.Equal("4714", sa.txtBPNr.Text)
+        Assert.Equal("Muster AG", sa.Label5.Text)
+        main.Close()
+    End Sub
+
+    <Fact>
     Sub A_document_is_stored_and_fetched_unchanged_and_a_second_save_replaces_it()
         Connect()
         Dim id As String = NewId()
