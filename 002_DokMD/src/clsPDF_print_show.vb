@@ -1,5 +1,6 @@
 ''' <summary>
-''' Hands a file to the desktop: its viewer to show it, or its print verb to print it.
+''' Hands a file to the desktop: its viewer to show it, or its printer to print it. Under Mono on
+''' Linux the shell hands no document on, so xdg-open shows it and lp prints it.
 ''' </summary>
 Public Class clsPDF_print_show
     Public Enum Enum_Art
@@ -12,6 +13,10 @@ Public Class clsPDF_print_show
         psi.UseShellExecute = True
         If Art = Enum_Art.Drucken Then
             psi.Verb = "print"
+        End If
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            psi = New ProcessStartInfo(If(Art = Enum_Art.Drucken, "lp", "xdg-open"), """" & Dateiname & """")
+            psi.UseShellExecute = False
         End If
         Process.Start(psi)
     End Sub

@@ -27,6 +27,7 @@ Public Class frmMain
 
         fMehrfachdruck = New frmMehrfachdruck
         fMehrfachdruck.MdiParent = Me
+        fMehrfachdruck.Show()
         fMehrfachdruck.InitForm()
     End Sub
 

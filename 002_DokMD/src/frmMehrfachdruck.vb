@@ -356,15 +356,15 @@ Public Class frmMehrfachdruck
                     Console.WriteLine("StartColdDruckJob - JobID=" & i.ToString() & " Fehler 1: " & ex.Message)
                     Me.UpdateCollection(i, enum_MehrfachdruckFeld.Status, "Fehler beim Drucken")
                 Finally
-                    InitAnzeige()
-                    AnzeigePopup()
+                    Me.Invoke(New MethodInvoker(AddressOf InitAnzeige))
+                    Me.Invoke(New MethodInvoker(AddressOf AnzeigePopup))
                 End Try
 
             Catch ex As Exception
                 Console.WriteLine("StartColdDruckJob - JobID=" & i.ToString() & " Fehler 2: " & ex.Message)
                 Me.UpdateCollection(i, enum_MehrfachdruckFeld.Status, "Fehler beim Drucken")
-                InitAnzeige()
-                AnzeigePopup()
+                Me.Invoke(New MethodInvoker(AddressOf InitAnzeige))
+                Me.Invoke(New MethodInvoker(AddressOf AnzeigePopup))
             End Try
         Catch ex As Exception
             Console.WriteLine("StartColdDruckJob - JobID=" & i.ToString() & " Fehler 3: " & ex.Message)

@@ -25,7 +25,6 @@ Public Class BenutzerTests
             Assert.DoesNotContain("ux9999", saved)
             Assert.Contains(EncryptText("ux9999", "Selbstanzeigen"), saved)
 
-            Userdata = New DataSet
             main = Start(New frmMD)
             Assert.Contains("ux9999", Userdata.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
             main.Close()

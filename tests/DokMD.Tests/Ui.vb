@@ -14,9 +14,59 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Opens the main window with a work form, as each part's My.Application start does.
+    ''' Pumps until the condition holds, at most for the given seconds.
+    ''' </summary>
+    Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until condition()
+            If Date.Now > until Then Return False
+            Pump(100)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Puts stand-ins for the desktop's viewer (xdg-open) and printer (lp) first on PATH; each
+    ''' writes its name and the file it is handed into the returned file.
+    ''' </summary>
+    Function FakeDesktop() As String
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim handed As String = IO.Path.Combine(dir, "handed.txt")
+        For Each name As String In {"xdg-open", "lp"}
+            Dim script As String = IO.Path.Combine(dir, name)
+            IO.File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo """ & name & " $*"" >> " & handed & vbLf)
+            Process.Start("chmod", "+x " & script).WaitForExit()
+        Next
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
+        IO.File.WriteAllText(handed, "")
+        Return handed
+    End Function
+
+    ''' <summary>
+    ''' The rows of the print spooler's list: type, count and status of each job.
+    ''' </summary>
+    Function SpoolerRows() As String()
+        Return fMehrfachdruck.lvDruckauftraege.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text & "|" & i.SubItems(3).Text & "|" & i.SubItems(4).Text).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Selects a job in the spooler and opens its context menu, as a right click does.
+    ''' </summary>
+    Sub SpoolerMenu(ByVal index As Integer)
+        fMehrfachdruck.lvDruckauftraege.Items(index).Selected = True
+        Dim popup As Reflection.MethodInfo = GetType(ContextMenu).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        popup.Invoke(fMehrfachdruck.ContextMenu1, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Opens the main window with a work form, as each part's My.Application start does, on the
+    ''' empty job and user tables of a new process.
     ''' </summary>
     Function Start(ByVal work As Form) As frmMain
+        _HashDruckanzeige.Clear()
+        _HashThreads.Clear()
+        Userdata = New DataSet
         Dim main As New frmMain(work)
         main.Show()
         Pump()
