@@ -25,13 +25,14 @@ Public Class frmMain
             r(0) = DecryptText(r(0).ToString, "Selbstanzeigen")
         Next
 
+        ' Shown once, so that its window belongs to this thread; InitForm hides it again.
         fMehrfachdruck = New frmMehrfachdruck
         fMehrfachdruck.MdiParent = Me
         fMehrfachdruck.Show()
         fMehrfachdruck.InitForm()
-    End Sub
 
-    Private Sub frmMain_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        ' Shown disabled: Mono's MDI activation would otherwise fire the Leave of the work form's
+        ' first field (DokSA's partner number) before anything was typed.
         m_Arbeitsform.MdiParent = Me
         m_Arbeitsform.Enabled = False
         m_Arbeitsform.Show()
