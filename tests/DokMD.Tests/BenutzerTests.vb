@@ -19,7 +19,7 @@ Public Class BenutzerTests
             Pump()
             frm.ToolStripButton2.PerformClick()
             Pump()
-            main.Close()
+            Quit(main)
 
             Dim saved As String = IO.File.ReadAllText(file)
             Assert.DoesNotContain("ux9999", saved)
@@ -27,7 +27,7 @@ Public Class BenutzerTests
 
             main = Start(New frmMD)
             Assert.Contains("ux9999", Userdata.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
-            main.Close()
+            Quit(main)
         Finally
             IO.File.WriteAllText(file, original)
         End Try

@@ -25,7 +25,7 @@ Public Class DataTests
         Pump()
         Assert.Equal({"COLD000000000000000001", "OFFI000000000000000001", "COLD000000000000000003", "COLD000000000000000004", "OFFI000000000000000002"}, GridValues(md.DokList, "dokumentid"))
         Assert.True(md.Button2.Enabled)
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>
@@ -46,7 +46,7 @@ Public Class DataTests
         sa.Button1.PerformClick()
         Pump()
         Assert.Equal(4, sa.DokList.Splits(0).Rows.Count)
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>
@@ -65,7 +65,7 @@ Public Class DataTests
         Assert.Equal("Eingegebener Parter ist nicht vorhanden", message)
         Assert.Equal("[Kein Partner ausgwählt]", sa.Label5.Text)
         Assert.False(sa.Button1.Enabled)
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>
@@ -86,7 +86,7 @@ Public Class DataTests
         Assert.Equal({"4711", "4714"}, found)
         Assert.Equal("4714", sa.txtBPNr.Text)
         Assert.Equal("Muster AG", sa.Label5.Text)
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>

@@ -6,7 +6,7 @@ Public Class ImportTests
         Dim md As frmMD = main.MdiChildren.OfType(Of frmMD).Single()
         Import(md.Button4, file)
         ImportPartners = md.ListBox1.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray()
-        main.Close()
+        Quit(main)
     End Function
 
     <Fact>

@@ -51,7 +51,7 @@ Public Class PrintTests
         Assert.Contains("DokumentId: COLD000000000000000003", pdf)
         Assert.Contains("PartnerName: Muster AG", pdf)
         Assert.Equal(journal + 1, JournalCount("COLD000000000000000002"))
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>
@@ -76,7 +76,7 @@ Public Class PrintTests
         Dim office As String = dir & "OFFI000000000000000001.doc"
         Assert.Equal("{\rtf1 Brief an Muster AG}", IO.File.ReadAllText(office))
         Assert.Equal("lp " & office, IO.File.ReadAllLines(handed).Single())
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>
@@ -101,7 +101,7 @@ Public Class PrintTests
             Assert.True(WaitFor(Function() SpoolerRows().Length = left))
         Next
         Assert.Equal(expected, IO.File.ReadAllLines(handed))
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>
@@ -124,6 +124,6 @@ Public Class PrintTests
         SpoolerMenu(0)
         fMehrfachdruck.nmuDelete.PerformClick()
         Assert.True(WaitFor(Function() SpoolerRows().Length = 1))
-        main.Close()
+        Quit(main)
     End Sub
 End Class

@@ -9,7 +9,7 @@ Public Class StartTests
         Assert.False(fMehrfachdruck.Visible)
         Assert.Equal(10, Packagegroesse)
         Assert.Contains("ux4711", Userdata.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
-        main.Close()
+        Quit(main)
     End Sub
 
     <Fact>
@@ -17,6 +17,6 @@ Public Class StartTests
         Dim main As frmMain = Start(New DokSA.Form1)
         Assert.True(main.MdiChildren.OfType(Of DokSA.Form1).Single().Visible)
         Assert.Same(main, fMehrfachdruck.MdiParent)
-        main.Close()
+        Quit(main)
     End Sub
 End Class

@@ -74,20 +74,33 @@ Module Ui
     End Function
 
     ''' <summary>
-    ''' Answers the next modal dialog while the form under test waits in it.
+    ''' Answers the next modal dialog while the form under test waits in it, or every one until
+    ''' the returned timer is stopped.
     ''' </summary>
-    Sub OnDialog(ByVal answer As Action(Of Form))
+    Function OnDialog(ByVal answer As Action(Of Form), Optional ByVal every As Boolean = False) As Timer
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.Modal AndAlso f.Visible Then
-                                       t.Stop()
+                                       If Not every Then t.Stop()
                                        answer(f)
                                        Exit Sub
                                    End If
                                Next
                            End Sub
         t.Start()
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' Closes the main window. Closing moves the focus, and a work form may answer that with
+    ''' messages (DokSA's empty partner number), which are closed too.
+    ''' </summary>
+    Sub Quit(ByVal main As frmMain)
+        Dim t As Timer = OnDialog(Sub(d) d.Close(), True)
+        main.Close()
+        Pump()
+        t.Stop()
     End Sub
 
     ''' <summary>
