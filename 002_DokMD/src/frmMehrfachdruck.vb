@@ -356,6 +356,7 @@ Public Class frmMehrfachdruck
                     Console.WriteLine("StartColdDruckJob - JobID=" & i.ToString() & " Fehler 1: " & ex.Message)
                     Me.UpdateCollection(i, enum_MehrfachdruckFeld.Status, "Fehler beim Drucken")
                 Finally
+                    ' The list and the window belong to the UI thread, which refreshes them.
                     Me.Invoke(New MethodInvoker(AddressOf InitAnzeige))
                     Me.Invoke(New MethodInvoker(AddressOf AnzeigePopup))
                 End Try
