@@ -281,9 +281,7 @@ Public Class DocMgmt
             Dim fileBuffer As Byte() = dr(1)
             Dim size As Long
             size = UBound(fileBuffer)
-            ' OpenOrCreate does not truncate. If the existing target file is longer than the
-            ' written data, its old trailing bytes remain.
-            Dim fileStream As New IO.FileStream(sDokumentName, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Dim fileStream As New IO.FileStream(sDokumentName, IO.FileMode.Create, IO.FileAccess.Write)
             fileStream.Write(fileBuffer, 0, size)
             fileStream.Close()
             fileStream = Nothing
@@ -337,7 +335,7 @@ Public Class DocMgmt
             End Select
             Dim size As Long
             size = UBound(fileBuffer)
-            Dim fileStream As New IO.FileStream(sdokumentname, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Dim fileStream As New IO.FileStream(sdokumentname, IO.FileMode.Create, IO.FileAccess.Write)
             fileStream.Write(fileBuffer, 0, size)
             fileStream.Close()
             fileStream = Nothing
@@ -390,7 +388,7 @@ Public Class DocMgmt
             End Select
             Dim size As Long
             size = UBound(fileBuffer)
-            Dim fileStream As New IO.FileStream(sdokumentname, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Dim fileStream As New IO.FileStream(sdokumentname, IO.FileMode.Create, IO.FileAccess.Write)
             fileStream.Write(fileBuffer, 0, size)
             fileStream.Close()
             fileStream = Nothing
@@ -464,7 +462,7 @@ Public Class DocMgmt
 
             Dim size As Long
             size = UBound(fileBuffer)
-            Dim fileStream As New IO.FileStream(sdokumentname, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Dim fileStream As New IO.FileStream(sdokumentname, IO.FileMode.Create, IO.FileAccess.Write)
             fileStream.Write(fileBuffer, 0, size)
             fileStream.Close()
             fileStream = Nothing

@@ -102,7 +102,7 @@ Public Class DataTests
 
         Dim second As Byte() = {0, 1, 2, 0}
         Assert.True(dm.Save_To_DB(id, TempFile(".bin", second)))
-        back = TempFile(".bin", Nothing)
+        ' Fetched over the longer first copy: nothing of it may remain.
         Assert.True(dm.Get_From_DB(id, back))
         Assert.Equal(second, IO.File.ReadAllBytes(back))
     End Sub
