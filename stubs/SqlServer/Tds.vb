@@ -48,7 +48,7 @@ Public Class TdsType
         If type Is GetType(Long) Then Return New TdsType(INTN, 8)
         If type Is GetType(Boolean) Then Return New TdsType(BITN, 1)
         If type Is GetType(Double) OrElse type Is GetType(Single) OrElse type Is GetType(Decimal) Then Return New TdsType(FLTN, 8)
-        If type Is GetType(DateTime) Then Return New TdsType(DATETIMN, 8)
+        If type Is GetType(DateTime) OrElse type Is GetType(DateOnly) Then Return New TdsType(DATETIMN, 8)
         If type Is GetType(Byte()) Then Return New TdsType(BIGVARBIN, MAXLEN)
         If size.HasValue AndAlso size.Value > 0 AndAlso size.Value <= 4000 Then Return New TdsType(NVARCHAR, size.Value * 2)
         Return New TdsType(NVARCHAR, MAXLEN)
@@ -152,7 +152,7 @@ Public Class TdsType
             Case FLTN
                 w.Write(Convert.ToDouble(value))
             Case DATETIMN
-                Dim d As DateTime = Convert.ToDateTime(value)
+                Dim d As DateTime = If(TypeOf value Is DateOnly, CType(value, DateOnly).ToDateTime(TimeOnly.MinValue), Convert.ToDateTime(value))
                 w.Write(CInt((d.Date - New DateTime(1900, 1, 1)).TotalDays))
                 w.Write(CUInt(Math.Round(d.TimeOfDay.TotalMilliseconds * 3 / 10)))
             Case Else
