@@ -79,6 +79,7 @@ Public Class DocMgmt
                 End If
 
             Catch ex As Exception
+                scoDBConnection.Close()
                 Return False
             End Try
 
@@ -104,7 +105,7 @@ Public Class DocMgmt
         Dim teldaDataSet0 As New DataSet
 
         'Open the Image
-        Dim fileStream As New IO.FileStream(sDokumentName, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
+        Dim fileStream As New IO.FileStream(sDokumentName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim fileBuffer(fileStream.Length) As Byte
         fileStream.Read(fileBuffer, 0, fileStream.Length)
         fileStream.Close()
@@ -156,8 +157,10 @@ Public Class DocMgmt
 
 
         Catch ex As Exception
-            ' Unlike Save_To_DB, failures here show a message box before returning False.
+            ' Unlike Save_To_DB, failures here show a message box before returning False. A missing
+            ' file throws before this Try.
             MsgBox(ex.Message)
+            scoDBConnection.Close()
             Return False
         End Try
 
@@ -178,7 +181,7 @@ Public Class DocMgmt
         Dim teldaDataSet0 As New DataSet
 
         'Open the Image
-        Dim fileStream As New IO.FileStream(sDokumentName, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
+        Dim fileStream As New IO.FileStream(sDokumentName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim fileBuffer(fileStream.Length) As Byte
         fileStream.Read(fileBuffer, 0, fileStream.Length)
         fileStream.Close()
@@ -231,6 +234,7 @@ Public Class DocMgmt
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            scoDBConnection.Close()
             Return False
         End Try
 
@@ -286,6 +290,7 @@ Public Class DocMgmt
             fileStream.Close()
             fileStream = Nothing
         Catch ex As Exception
+            scoDBConnection.Close()
             Return False
         End Try
 
@@ -340,7 +345,7 @@ Public Class DocMgmt
             fileStream.Close()
             fileStream = Nothing
         Catch ex As Exception
-            ' Exit Function skips closing the connection below.
+            scoDBConnection.Close()
             Get_layout_from_DB = False
             Exit Function
         End Try
@@ -393,6 +398,7 @@ Public Class DocMgmt
             fileStream.Close()
             fileStream = Nothing
         Catch ex As Exception
+            scoDBConnection.Close()
             Get_suchlayout_from_DB = False
             Exit Function
         End Try
@@ -467,6 +473,7 @@ Public Class DocMgmt
             fileStream.Close()
             fileStream = Nothing
         Catch ex As Exception
+            scoDBConnection.Close()
             get_office_2010_XML_File = False
             Exit Function
         End Try

@@ -114,7 +114,9 @@ Public Class DataTests
         Dim back As String = TempFile(".rtf", Nothing)
         Assert.True(dm.Get_From_DB("OFFI000000000000000002", back))
         Assert.Equal("{\rtf1 Brief an Beispiel GmbH}", IO.File.ReadAllText(back))
+        ConnectWithOneConnection()
         Assert.False(dm.Get_From_DB("XXXX00nothing", TempFile(".rtf", Nothing)))
+        Assert.True(dm.Get_From_DB("OFFI000000000000000002", back))
     End Sub
 
     <Fact>
@@ -129,7 +131,10 @@ Public Class DataTests
         Assert.Equal("True", dm.Get_layout_from_DB(nr, m))
         Assert.Equal(New Byte() {1, 2, 3}, IO.File.ReadAllBytes(t))
         Assert.Equal(New Byte() {4, 5}, IO.File.ReadAllBytes(m))
+        Assert.Throws(Of IO.FileNotFoundException)(Function() dm.Save_Layout_DB(nr, TempFile("T.lyt", Nothing)))
+        ConnectWithOneConnection()
         Assert.Equal("False", dm.Get_layout_from_DB(nr, TempFile("V.lyt", Nothing)))
+        Assert.Equal("True", dm.Get_layout_from_DB(nr, t))
     End Sub
 
     <Fact>
@@ -141,7 +146,10 @@ Public Class DataTests
         Dim v As String = TempFile("VS.lyt", Nothing)
         Assert.Equal("True", dm.Get_suchlayout_from_DB(nr, v))
         Assert.Equal(New Byte() {9, 8, 7}, IO.File.ReadAllBytes(v))
+        Assert.Throws(Of IO.FileNotFoundException)(Function() dm.Save_SuchLayout_DB(nr, TempFile("VS.lyt", Nothing)))
+        ConnectWithOneConnection()
         Assert.Equal("False", dm.Get_suchlayout_from_DB(nr, TempFile("TS.lyt", Nothing)))
+        Assert.Equal("True", dm.Get_suchlayout_from_DB(nr, v))
     End Sub
 
     <Fact>

@@ -138,6 +138,15 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Points the data classes at a pool of their own that holds one connection, so a call that
+    ''' leaves its connection open makes the next one fail.
+    ''' </summary>
+    Sub ConnectWithOneConnection()
+        Connect()
+        sConnectionString &= ";Max Pool Size=1;Connect Timeout=3;Application Name=" & Guid.NewGuid().ToString("N")
+    End Sub
+
+    ''' <summary>
     ''' The text of a message box, which Mono's MessageBox keeps in a field of its form.
     ''' </summary>
     Function MessageText(ByVal box As Form) As String
