@@ -101,12 +101,18 @@ Public Class C1TrueDBGrid
         Next
     End Sub
 
-    Protected Overrides Sub OnUserDeletingRow(ByVal e As DataGridViewRowCancelEventArgs)
-        MyBase.OnUserDeletingRow(e)
-        If Not e.Cancel AndAlso TypeOf e.Row.Tag Is DataRow Then
-            CType(e.Row.Tag, DataRow).Delete()
+    ''' <summary>
+    ''' Mono's DataGridView removes the selected rows on the Delete key without raising
+    ''' UserDeletingRow, so their DataRows are deleted here first.
+    ''' </summary>
+    Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+        If e.KeyData = Keys.Delete AndAlso AllowUserToDeleteRows AndAlso Not IsCurrentCellInEditMode Then
+            For Each row As DataGridViewRow In MyBase.SelectedRows
+                If TypeOf row.Tag Is DataRow Then CType(row.Tag, DataRow).Delete()
+            Next
         End If
-    End Sub
+        Return MyBase.ProcessDataGridViewKey(e)
+    End Function
 
     Public Shadows ReadOnly Property SelectedRows() As SelectedRowCollection
         Get
