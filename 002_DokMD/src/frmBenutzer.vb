@@ -7,12 +7,14 @@ Public Class frmBenutzer
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         'Anpassung der Werte in der Datenbank
-        For Each r As DataRow In Userdata.Tables(0).Rows
-            ' Rows hold ciphertext until the decrypt loop below.
+        ' The copy takes the ciphertext, so Userdata keeps the plain values when writing fails.
+        Dim Kopie As DataSet = Userdata.Copy()
+        For Each r As DataRow In Kopie.Tables(0).Rows
             r(0) = EncryptText(r(0).ToString, "Selbstanzeigen")
         Next
 
-        Userdata.WriteXml(Application.StartupPath & "\users.xml")
+        ' With its schema the file gives the table back even when it holds no user.
+        Kopie.WriteXml(Application.StartupPath & "\users.xml", XmlWriteMode.WriteSchema)
         ' Clear first so ReadXml rebuilds the table from the file rather than merging into it.
         Userdata.Tables.Clear()
         Userdata.ReadXml(Application.StartupPath & "\users.xml")
