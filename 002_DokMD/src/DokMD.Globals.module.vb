@@ -24,7 +24,8 @@ Module Globals
     Public ConnectionFileName As String = ""
     Public Userdata As New DataSet
     Public _HashThreads As New Hashtable()
-    Public _HashDruckanzeige As New Hashtable()
+    ' The print jobs' threads add and change entries while the list is built from it.
+    Public _HashDruckanzeige As Hashtable = Hashtable.Synchronized(New Hashtable())
     Public Packagegroesse As Integer
     Public DelayTime As Integer
     Public temppfad As String = "h:\tssettings\edoka\"

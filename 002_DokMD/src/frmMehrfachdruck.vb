@@ -143,7 +143,7 @@ Public Class frmMehrfachdruck
 
             ' Column 0 holds the JobID in a zero-width column. The menu handlers read it back with
             ' CInt. Column 2 holds the type and column 4 the status.
-            Dim objEnum As IDictionaryEnumerator = coltmp.GetEnumerator()
+            Dim objEnum As IDictionaryEnumerator = CType(coltmp.Clone(), Hashtable).GetEnumerator()
             Dim objEntry As DictionaryEntry
             Dim obj As clsSpooler_Data
             While objEnum.MoveNext()
@@ -427,7 +427,7 @@ Public Class frmMehrfachdruck
             Dim objDict As clsSpooler_Data
             Dim objEntry As DictionaryEntry
 
-            Dim objEnum As IDictionaryEnumerator = Globals._HashDruckanzeige.GetEnumerator
+            Dim objEnum As IDictionaryEnumerator = CType(Globals._HashDruckanzeige.Clone(), Hashtable).GetEnumerator
             While objEnum.MoveNext()
                 objEntry = objEnum.Current()
                 objDict = objEntry.Value
@@ -454,14 +454,13 @@ Public Class frmMehrfachdruck
             Dim objDict As clsSpooler_Data
             Dim objEntry As DictionaryEntry
 
-            Dim objEnum As IDictionaryEnumerator = Globals._HashDruckanzeige.GetEnumerator
+            Dim objEnum As IDictionaryEnumerator = CType(Globals._HashDruckanzeige.Clone(), Hashtable).GetEnumerator
             While objEnum.MoveNext()
                 objEntry = objEnum.Current()
                 objDict = objEntry.Value
 
                 If objDict.JobID = iJobID Then
-                    ' Leaving the loop right after Remove is required. Moving on with an
-                    ' enumerator over a changed Hashtable throws InvalidOperationException.
+                    ' The loop runs over a copy, so Remove does not disturb it.
                     Globals._HashDruckanzeige.Remove(iJobID)
                     Exit While
                 End If
@@ -485,7 +484,7 @@ Public Class frmMehrfachdruck
             Dim objEntry As DictionaryEntry
             htTmp = OrgColl
 
-            Dim objEnum As IDictionaryEnumerator = Globals._HashDruckanzeige.GetEnumerator
+            Dim objEnum As IDictionaryEnumerator = CType(Globals._HashDruckanzeige.Clone(), Hashtable).GetEnumerator
             While objEnum.MoveNext()
                 objEntry = objEnum.Current()
                 objDict = objEntry.Value
@@ -511,7 +510,7 @@ Public Class frmMehrfachdruck
             Dim objEntry As DictionaryEntry
             htTmp = OrgColl
 
-            Dim objEnum As IDictionaryEnumerator = Globals._HashDruckanzeige.GetEnumerator
+            Dim objEnum As IDictionaryEnumerator = CType(Globals._HashDruckanzeige.Clone(), Hashtable).GetEnumerator
             While objEnum.MoveNext()
                 objEntry = objEnum.Current()
                 objDict = objEntry.Value
@@ -569,6 +568,8 @@ Public Class frmMehrfachdruck
 
             colColdData = GetDataFromColl(Globals._HashDruckanzeige, CInt(lvDruckauftraege.Items(m_MenuEintrag).SubItems(0).Text))
 
+            ' DruckAnfrage rebuilds the list, so the chosen job's row is kept before.
+            Dim Eintrag As ListViewItem = lvDruckauftraege.Items(m_MenuEintrag)
             If lvDruckauftraege.Items(m_MenuEintrag).SubItems(2).Text = "Cold-Druck" Then
                 DruckAnfrage(colColdData, colOfficeData)
             Else
@@ -577,14 +578,15 @@ Public Class frmMehrfachdruck
 
             ' The old entry is only removed when it had failed. Otherwise it stays next to the new
             ' job.
-            If lvDruckauftraege.Items(m_MenuEintrag).SubItems(4).Text = "Fehler beim Drucken" Then
-                DeleteEntryCollection(CInt(lvDruckauftraege.Items(m_MenuEintrag).SubItems(0).Text))
+            If Eintrag.SubItems(4).Text = "Fehler beim Drucken" Then
+                DeleteEntryCollection(CInt(Eintrag.SubItems(0).Text))
             Else
                 InitAnzeige()
 
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
@@ -742,7 +744,8 @@ Public Class frmMehrfachdruck
             Catch ex As Exception
 
             End Try
-            ' If this throws, the outer Catch swallows it and Finally still disposes the command.
+            ' If this throws, the outer Catch closes a connection opened here and swallows the error,
+            ' and Finally still disposes the command.
             cmd.ExecuteNonQuery()
             If test = True Then
                 Try
@@ -754,7 +757,7 @@ Public Class frmMehrfachdruck
 
             End If
         Catch ex As Exception
-
+            If test = True Then cmd.Connection.Close()
         Finally
             cmd.Dispose()
         End Try

@@ -126,4 +126,22 @@ Public Class PrintTests
         Assert.True(WaitFor(Function() SpoolerRows().Length = 1))
         Quit(main)
     End Sub
+
+    <Fact>
+    Sub A_failed_job_requested_again_is_replaced_by_the_new_one()
+        Dim main As frmMain = Start(New frmMD)
+        Dim docs As New Collection
+        docs.Add(New clsMehrfachdruck_Data("C2005-0002", "4711", clsMehrfachdruck_Data.Enum_Typ.HOST, False, "200", "", "Muster AG", ""))
+        temppfad = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        fMehrfachdruck.DruckAnfrage(docs, New Collection)
+        Assert.True(WaitFor(Function() SpoolerRows().SequenceEqual({"Cold-Druck|1|Fehler beim Drucken"})))
+        SetTempPath()
+        fMehrfachdruck.DruckAnfrage(docs, New Collection)
+        Assert.True(WaitFor(Function() SpoolerRows().Contains("Cold-Druck|1|" & READY)))
+
+        SpoolerMenu(Array.IndexOf(SpoolerRows(), "Cold-Druck|1|Fehler beim Drucken"))
+        fMehrfachdruck.nmuRefresh.PerformClick()
+        Assert.True(WaitFor(Function() SpoolerRows().SequenceEqual({"Cold-Druck|1|" & READY, "Cold-Druck|1|" & READY})))
+        Quit(main)
+    End Sub
 End Class

@@ -64,7 +64,7 @@ Module Ui
     ''' empty job and user tables of a new process.
     ''' </summary>
     Function Start(ByVal work As Form) As frmMain
-        _HashDruckanzeige.Clear()
+        _HashDruckanzeige = Hashtable.Synchronized(New Hashtable())
         _HashThreads.Clear()
         Userdata = New DataSet
         Dim main As New frmMain(work)
