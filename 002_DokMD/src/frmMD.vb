@@ -164,11 +164,11 @@ Public Class frmMD
                     print_office(DokList.Columns("dokumentid").CellValue(Print_Indizes(i)), Me, True)
                 End If
                 ' Only reached when the check did not throw; a failing document is skipped
-                ' silently and does not count toward the batch.
+                ' with a message and does not count toward the batch.
                 count = count + 1
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
 
             ' A batch closes once Packagegroesse documents have passed the check; office documents
@@ -230,7 +230,7 @@ Public Class frmMD
             NOVA_Partnernr = scmd.Parameters("@coldpartnernr").Value
             Return scmd.Parameters("@colddokumentid").Value
         Catch ex As Exception
-            MsgBox("Status Dokumentbearbeitung::" & scmd.CommandText & "::" & ex.Message)
+            Throw New Exception("Status Dokumentbearbeitung::" & scmd.CommandText & "::" & ex.Message, ex)
         Finally
             scmd.Dispose()
             SqlSelAdapter.Dispose()
@@ -246,6 +246,7 @@ Public Class frmMD
             txtBPNr.Text = frm.PartnerNr
             Call Update_BP()
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub txtBPNr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBPNr.KeyDown
@@ -276,7 +277,7 @@ Public Class frmMD
                 Button2.Enabled = False
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
