@@ -126,7 +126,7 @@ Public Class Form1
                 zeile += 1
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
 
             ' Full batch: send it, update the progress window, then wait before the next one.
@@ -181,6 +181,7 @@ Public Class Form1
             txtBPNr.Text = FrmPartnersuche.PartnerNr
             Update_BP()
         End If
+        FrmPartnersuche.Dispose()
     End Sub
 
 
@@ -213,8 +214,8 @@ Public Class Form1
                 Button1.Enabled = True
                 Button2.Enabled = False
             End If
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
