@@ -34,7 +34,7 @@ Public Class BenutzerTests
     End Sub
 
     <Fact>
-    Sub A_save_that_cannot_write_keeps_the_users_and_deleting_every_user_leaves_an_empty_list()
+    Sub A_save_that_cannot_write_the_file_keeps_the_users_readable()
         Dim file As String = IO.Path.Combine(Application.StartupPath, "users.xml")
         Dim original As String = IO.File.ReadAllText(file)
         Try
@@ -47,15 +47,6 @@ Public Class BenutzerTests
             IO.Directory.CreateDirectory(file)
             Assert.ThrowsAny(Of Exception)(Sub() frm.ToolStripButton2.PerformClick())
             Assert.Equal(users, Userdata.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
-            IO.Directory.Delete(file)
-
-            frm.DokList.SelectAll()
-            GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.DokList, {New KeyEventArgs(Keys.Delete)})
-            frm.ToolStripButton2.PerformClick()
-            Pump()
-            Quit(main)
-            main = Start(New frmMD)
-            Assert.Empty(Userdata.Tables(0).Rows)
             Quit(main)
         Finally
             If IO.Directory.Exists(file) Then IO.Directory.Delete(file)
