@@ -132,7 +132,7 @@ Public Class PrintTests
         Dim main As frmMain = Start(New frmMD)
         Dim docs As New Collection
         docs.Add(New clsMehrfachdruck_Data("C2005-0002", "4711", clsMehrfachdruck_Data.Enum_Typ.HOST, False, "200", "", "Muster AG", ""))
-        temppfad = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        IO.Directory.Delete(SetTempPath())
         fMehrfachdruck.DruckAnfrage(docs, New Collection)
         Assert.True(WaitFor(Function() SpoolerRows().SequenceEqual({"Cold-Druck|1|Fehler beim Drucken"})))
         SetTempPath()
