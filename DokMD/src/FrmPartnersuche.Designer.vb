@@ -20,10 +20,10 @@ Partial Class FrmPartnersuche
         Me.Label1 = New System.Windows.Forms.Label
         Me.txtSuche = New System.Windows.Forms.TextBox
         Me.Button1 = New System.Windows.Forms.Button
-        Me.DokList = New C1.Win.C1TrueDBGrid.C1TrueDBGrid
+        Me.PartnerList = New C1.Win.C1TrueDBGrid.C1TrueDBGrid
         Me.Button2 = New System.Windows.Forms.Button
         Me.Button3 = New System.Windows.Forms.Button
-        CType(Me.DokList, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PartnerList, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'Label1
@@ -51,14 +51,14 @@ Partial Class FrmPartnersuche
         Me.Button1.Text = "Suchen"
         Me.Button1.UseVisualStyleBackColor = True
         '
-        'DokList
+        'PartnerList
         '
-        Me.DokList.Location = New System.Drawing.Point(12, 40)
-        Me.DokList.MultiSelect = False
-        Me.DokList.Name = "DokList"
-        Me.DokList.ReadOnly = True
-        Me.DokList.Size = New System.Drawing.Size(460, 200)
-        Me.DokList.TabIndex = 3
+        Me.PartnerList.Location = New System.Drawing.Point(12, 40)
+        Me.PartnerList.MultiSelect = False
+        Me.PartnerList.Name = "PartnerList"
+        Me.PartnerList.ReadOnly = True
+        Me.PartnerList.Size = New System.Drawing.Size(460, 200)
+        Me.PartnerList.TabIndex = 3
         '
         'Button2
         '
@@ -88,13 +88,13 @@ Partial Class FrmPartnersuche
         Me.ClientSize = New System.Drawing.Size(484, 281)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.DokList)
+        Me.Controls.Add(Me.PartnerList)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.txtSuche)
         Me.Controls.Add(Me.Label1)
         Me.Name = "FrmPartnersuche"
         Me.Text = "Partnersuche"
-        CType(Me.DokList, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PartnerList, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -102,7 +102,7 @@ Partial Class FrmPartnersuche
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents txtSuche As System.Windows.Forms.TextBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents DokList As C1.Win.C1TrueDBGrid.C1TrueDBGrid
+    Friend WithEvents PartnerList As C1.Win.C1TrueDBGrid.C1TrueDBGrid
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents Button3 As System.Windows.Forms.Button
 

@@ -26,12 +26,12 @@ Partial Class frmBenutzer
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
         Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton
         Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton
-        Me.DokList = New C1.Win.C1TrueDBGrid.C1TrueDBGrid
+        Me.BenutzerList = New C1.Win.C1TrueDBGrid.C1TrueDBGrid
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
         Me.ToolStrip1.SuspendLayout()
-        CType(Me.DokList, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.BenutzerList, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'ToolStrip1
@@ -61,27 +61,27 @@ Partial Class frmBenutzer
         Me.ToolStripButton2.Size = New System.Drawing.Size(23, 22)
         Me.ToolStripButton2.Text = "Daten speichern"
         '
-        'DokList
+        'BenutzerList
         '
-        Me.DokList.AllowAddNew = True
-        Me.DokList.AllowDelete = True
-        Me.DokList.AlternatingRows = True
-        Me.DokList.Dock = System.Windows.Forms.DockStyle.Left
-        Me.DokList.FetchRowStyles = True
-        Me.DokList.FilterBar = True
-        Me.DokList.GroupByCaption = "Drag a column header here to group by that column"
-        Me.DokList.Images.Add(CType(resources.GetObject("DokList.Images"), System.Drawing.Image))
-        Me.DokList.Location = New System.Drawing.Point(0, 25)
-        Me.DokList.Name = "DokList"
-        Me.DokList.PreviewInfo.Location = New System.Drawing.Point(0, 0)
-        Me.DokList.PreviewInfo.Size = New System.Drawing.Size(0, 0)
-        Me.DokList.PreviewInfo.ZoomFactor = 75
-        Me.DokList.PrintInfo.PageSettings = CType(resources.GetObject("DokList.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
-        Me.DokList.ScrollTips = True
-        Me.DokList.Size = New System.Drawing.Size(352, 237)
-        Me.DokList.TabIndex = 13
-        Me.DokList.Text = "C1TrueDBGrid2"
-        Me.DokList.PropBag = resources.GetString("DokList.PropBag")
+        Me.BenutzerList.AllowAddNew = True
+        Me.BenutzerList.AllowDelete = True
+        Me.BenutzerList.AlternatingRows = True
+        Me.BenutzerList.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BenutzerList.FetchRowStyles = True
+        Me.BenutzerList.FilterBar = True
+        Me.BenutzerList.GroupByCaption = "Drag a column header here to group by that column"
+        Me.BenutzerList.Images.Add(CType(resources.GetObject("BenutzerList.Images"), System.Drawing.Image))
+        Me.BenutzerList.Location = New System.Drawing.Point(0, 25)
+        Me.BenutzerList.Name = "BenutzerList"
+        Me.BenutzerList.PreviewInfo.Location = New System.Drawing.Point(0, 0)
+        Me.BenutzerList.PreviewInfo.Size = New System.Drawing.Size(0, 0)
+        Me.BenutzerList.PreviewInfo.ZoomFactor = 75
+        Me.BenutzerList.PrintInfo.PageSettings = CType(resources.GetObject("BenutzerList.PrintInfo.PageSettings"), System.Drawing.Printing.PageSettings)
+        Me.BenutzerList.ScrollTips = True
+        Me.BenutzerList.Size = New System.Drawing.Size(352, 237)
+        Me.BenutzerList.TabIndex = 13
+        Me.BenutzerList.Text = "C1TrueDBGrid2"
+        Me.BenutzerList.PropBag = resources.GetString("BenutzerList.PropBag")
         '
         'Label1
         '
@@ -118,13 +118,13 @@ Partial Class frmBenutzer
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.DokList)
+        Me.Controls.Add(Me.BenutzerList)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Name = "frmBenutzer"
         Me.Text = "Benutzerverwaltung"
         Me.ToolStrip1.ResumeLayout(False)
         Me.ToolStrip1.PerformLayout()
-        CType(Me.DokList, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BenutzerList, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -132,7 +132,7 @@ Partial Class frmBenutzer
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents DokList As C1.Win.C1TrueDBGrid.C1TrueDBGrid
+    Friend WithEvents BenutzerList As C1.Win.C1TrueDBGrid.C1TrueDBGrid
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label

@@ -1,8 +1,8 @@
 Public Class frmBenutzer
 
     Private Sub frmBenutzer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        DokList.DataSource = Userdata.Tables(0)
-        DokList.DataMember = Userdata.Tables(0).TableName
+        BenutzerList.DataSource = Userdata.Tables(0)
+        BenutzerList.DataMember = Userdata.Tables(0).TableName
     End Sub
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
@@ -24,9 +24,9 @@ Public Class frmBenutzer
         Next
 
         ' Clear removed the bound table; unbind before binding the new one.
-        DokList.DataSource = Nothing
-        DokList.DataSource = Userdata.Tables(0)
-        DokList.DataMember = Userdata.Tables(0).TableName
+        BenutzerList.DataSource = Nothing
+        BenutzerList.DataSource = Userdata.Tables(0)
+        BenutzerList.DataMember = Userdata.Tables(0).TableName
 
     End Sub
 

@@ -266,13 +266,13 @@ Public Class frmMD
         Try
             Dim frm As New FrmPartnersuche
             frm.Partner_Suche(Me.txtBPNr.Text, 1)
-            If frm.PartnerKurzbezeichnnung = "" Then
+            If frm.PartnerKurzbezeichnung = "" Then
                 MsgBox("Eingegebener Parter ist nicht vorhanden", MsgBoxStyle.Critical)
                 Label5.Text = "[Kein Partner ausgwählt]"
                 Button1.Enabled = False
                 Button2.Enabled = False
             Else
-                Label5.Text = frm.PartnerKurzbezeichnnung
+                Label5.Text = frm.PartnerKurzbezeichnung
                 Button1.Enabled = True
                 Button2.Enabled = False
             End If
@@ -286,7 +286,7 @@ Public Class frmMD
         Me.Close()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMD_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Button1.Enabled = True
     End Sub
 

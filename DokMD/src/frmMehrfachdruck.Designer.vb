@@ -21,9 +21,9 @@ Partial Class frmMehrfachdruck
     Friend WithEvents lvDruckauftraege As System.Windows.Forms.ListView
     Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
     Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
-    Friend WithEvents nmuDelete As System.Windows.Forms.MenuItem
-    Friend WithEvents nmuRefresh As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuDurck As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuDelete As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRefresh As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuDruck As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
     Friend WithEvents lvid_JobID As System.Windows.Forms.ColumnHeader
     Friend WithEvents lvid_Auftrag As System.Windows.Forms.ColumnHeader
@@ -41,10 +41,10 @@ Partial Class frmMehrfachdruck
         Me.lvid_Status = New System.Windows.Forms.ColumnHeader
         Me.ContextMenu1 = New System.Windows.Forms.ContextMenu
         Me.mnuAnzeige = New System.Windows.Forms.MenuItem
-        Me.mnuDurck = New System.Windows.Forms.MenuItem
+        Me.mnuDruck = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
-        Me.nmuDelete = New System.Windows.Forms.MenuItem
-        Me.nmuRefresh = New System.Windows.Forms.MenuItem
+        Me.mnuDelete = New System.Windows.Forms.MenuItem
+        Me.mnuRefresh = New System.Windows.Forms.MenuItem
         Me.StatusBar1 = New System.Windows.Forms.StatusBar
         Me.SuspendLayout()
         '
@@ -90,32 +90,32 @@ Partial Class frmMehrfachdruck
         '
         'ContextMenu1
         '
-        Me.ContextMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAnzeige, Me.mnuDurck, Me.MenuItem2, Me.nmuDelete, Me.nmuRefresh})
+        Me.ContextMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAnzeige, Me.mnuDruck, Me.MenuItem2, Me.mnuDelete, Me.mnuRefresh})
         '
         'mnuAnzeige
         '
         Me.mnuAnzeige.Index = 0
         Me.mnuAnzeige.Text = "Dokument Anzeigen"
         '
-        'mnuDurck
+        'mnuDruck
         '
-        Me.mnuDurck.Index = 1
-        Me.mnuDurck.Text = "Drucken"
+        Me.mnuDruck.Index = 1
+        Me.mnuDruck.Text = "Drucken"
         '
         'MenuItem2
         '
         Me.MenuItem2.Index = 2
         Me.MenuItem2.Text = "-"
         '
-        'nmuDelete
+        'mnuDelete
         '
-        Me.nmuDelete.Index = 3
-        Me.nmuDelete.Text = "Auftrag löschen"
+        Me.mnuDelete.Index = 3
+        Me.mnuDelete.Text = "Auftrag löschen"
         '
-        'nmuRefresh
+        'mnuRefresh
         '
-        Me.nmuRefresh.Index = 4
-        Me.nmuRefresh.Text = "Auftrag erneut anfordern"
+        Me.mnuRefresh.Index = 4
+        Me.mnuRefresh.Text = "Auftrag erneut anfordern"
         '
         'StatusBar1
         '

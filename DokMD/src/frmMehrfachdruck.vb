@@ -17,7 +17,7 @@ Public Class frmMehrfachdruck
 
     Private tmpColColdData As Collection
     Private tmpColOfficeData As Collection
-    Private sAuftraNR As String
+    Private sAuftragNr As String
     Private printthread As Thread
 
     Private printfilename As String
@@ -157,7 +157,7 @@ Public Class frmMehrfachdruck
                 lvDruckauftraege.Items(i).SubItems.Add(obj.Status)
                 lvDruckauftraege.Items(i).ForeColor = Color.Black
                 ' Status texts are compared as literal strings here, in ContextMenu1_Popup and in
-                ' nmuRefresh_Click. A changed text must be changed in all of these places.
+                ' mnuRefresh_Click. A changed text must be changed in all of these places.
                 If obj.Status = "Dokument bereit zum drucken" Then
                     lvDruckauftraege.Items(i).BackColor = Color.FromArgb(255, 164, 253, 143)
                 End If
@@ -191,7 +191,7 @@ Public Class frmMehrfachdruck
         Try
 
             ' This text is only shown in the Auftrag column. It is not used as a key.
-            sAuftraNR = Date.Now.ToString.Trim()
+            sAuftragNr = Date.Now.ToString.Trim()
 
             iJobCounter = iJobCounter + 1
             Me.iJobID(0) = iJobCounter
@@ -210,7 +210,7 @@ Public Class frmMehrfachdruck
                 printthread.Name = "EDOKA_MehrfachDruck_" & (iJobCounter - 1).ToString.Trim()
                 printthread.Start()
                 ' The thread is stored under the same ID it reads from iJobID(0). This lets
-                ' nmuDelete_Click find it through the JobID in column 0. IDs only grow, so Add
+                ' mnuDelete_Click find it through the JobID in column 0. IDs only grow, so Add
                 ' never meets a duplicate key within one form instance.
                 Globals._HashThreads.Add(iJobCounter - 1, printthread)
             End If
@@ -265,7 +265,7 @@ Public Class frmMehrfachdruck
             Dim tmpColDruckdata As Collection
             tmpColDruckdata = tmpColColdData
 
-            tmp = New clsSpooler_Data(i, sAuftraNR, "Cold-Druck", "Daten Aufbereitung", tmpColDruckdata.Count.ToString.Trim(), tmpColDruckdata, Date.Now, 1, dateiname)
+            tmp = New clsSpooler_Data(i, sAuftragNr, "Cold-Druck", "Daten Aufbereitung", tmpColDruckdata.Count.ToString.Trim(), tmpColDruckdata, Date.Now, 1, dateiname)
             ' The entry key equals the JobID. DeleteEntryCollection removes entries by this key.
             Globals._HashDruckanzeige.Add(i, tmp)
             Console.WriteLine("StartColdDruckJob - JobID=" & i.ToString())
@@ -385,7 +385,7 @@ Public Class frmMehrfachdruck
             tmpColDruckdata = tmpColOfficeData
 
             Console.WriteLine("StartEdokaDruckJob - JobID=" & i.ToString())
-            Dim tmp As New clsSpooler_Data(i, sAuftraNR, "Office-Druck", "am drucken", tmpColDruckdata.Count.ToString.Trim(), tmpColDruckdata, Date.Now, 1, "")
+            Dim tmp As New clsSpooler_Data(i, sAuftragNr, "Office-Druck", "am drucken", tmpColDruckdata.Count.ToString.Trim(), tmpColDruckdata, Date.Now, 1, "")
             Globals._HashDruckanzeige.Add(i, tmp)
             System.Threading.Thread.Sleep(2000)
 
@@ -528,25 +528,25 @@ Public Class frmMehrfachdruck
     ''' Aborts the job's thread, if one is stored under this JobID, and then removes the entry. A
     ''' missing thread only writes a console message.
     ''' </summary>
-    Private Sub nmuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nmuDelete.Click
+    Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         Try
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
             Dim i As Integer
             i = CInt(lvDruckauftraege.Items(m_MenuEintrag).SubItems(0).Text)
-            Console.WriteLine("nmuDelete_Click =" & m_MenuEintrag.ToString() & " JobID " & i.ToString())
+            Console.WriteLine("mnuDelete_Click =" & m_MenuEintrag.ToString() & " JobID " & i.ToString())
             Try
                 Dim tmpThread As Threading.Thread
                 tmpThread = CType(Globals._HashThreads(i), Threading.Thread)
                 tmpThread.Abort()
             Catch ex As Exception
-                Console.WriteLine("nmuDelete_Click 1=" & m_MenuEintrag.ToString() & ex.Message)
+                Console.WriteLine("mnuDelete_Click 1=" & m_MenuEintrag.ToString() & ex.Message)
             End Try
 
             DeleteEntryCollection(i)
 
         Catch ex As Exception
-            Console.WriteLine("nmuDelete_Click 2=" & m_MenuEintrag.ToString() & ex.Message)
+            Console.WriteLine("mnuDelete_Click 2=" & m_MenuEintrag.ToString() & ex.Message)
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
@@ -557,7 +557,7 @@ Public Class frmMehrfachdruck
     ''' Re-requesting starts a new job with new IDs from the stored collection. The data is passed
     ''' in the Cold position for Cold jobs and in the Office position otherwise.
     ''' </summary>
-    Private Sub nmuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nmuRefresh.Click
+    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRefresh.Click
         Try
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Dim colColdData As Collection
@@ -634,7 +634,7 @@ Public Class frmMehrfachdruck
     ''' <summary>
     ''' Same as mnuAnzeige_Click, but sends the PDF to the printer.
     ''' </summary>
-    Private Sub mnuDurck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDurck.Click
+    Private Sub mnuDruck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDruck.Click
         Dim i As Integer
         Try
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -677,14 +677,14 @@ Public Class frmMehrfachdruck
                 If lvDruckauftraege.Items(m_MenuEintrag).SubItems(4).Text = "Dokument bereit zum drucken" Or _
                     lvDruckauftraege.Items(m_MenuEintrag).SubItems(4).Text = "Fehler beim ausdrucken" Then
                     mnuAnzeige.Enabled = True
-                    mnuDurck.Enabled = True
+                    mnuDruck.Enabled = True
                 Else
                     mnuAnzeige.Enabled = False
-                    mnuDurck.Enabled = False
+                    mnuDruck.Enabled = False
                 End If
             Else
                 mnuAnzeige.Enabled = False
-                mnuDurck.Enabled = False
+                mnuDruck.Enabled = False
             End If
         Catch ex As Exception
 

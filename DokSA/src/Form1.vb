@@ -204,13 +204,13 @@ Public Class Form1
             Dim FrmPartnersuche As New FrmPartnersuche
 
             FrmPartnersuche.Partner_Suche(txtBPNr.Text)
-            If FrmPartnersuche.PartnerKurzbezeichnnung = "" Then
+            If FrmPartnersuche.PartnerKurzbezeichnung = "" Then
                 MsgBox("Eingegebener Parter ist nicht vorhanden", MsgBoxStyle.Critical)
                 Label5.Text = "[Kein Partner ausgwählt]"
                 Button1.Enabled = False
                 Button2.Enabled = False
             Else
-                Label5.Text = FrmPartnersuche.PartnerKurzbezeichnnung
+                Label5.Text = FrmPartnersuche.PartnerKurzbezeichnung
                 Button1.Enabled = True
                 Button2.Enabled = False
             End If

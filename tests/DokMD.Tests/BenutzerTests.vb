@@ -10,7 +10,7 @@ Public Class BenutzerTests
             main.BenutzerToolStripMenuItem.PerformClick()
             Pump()
             Dim frm As frmBenutzer = main.MdiChildren.OfType(Of frmBenutzer).Single()
-            Dim grid As C1.Win.C1TrueDBGrid.C1TrueDBGrid = frm.DokList
+            Dim grid As C1.Win.C1TrueDBGrid.C1TrueDBGrid = frm.BenutzerList
             grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells(0)
             grid.BeginEdit(True)
             grid.EditingControl.Text = "ux9999"

@@ -77,8 +77,8 @@ Public Class DataTests
                      Dim search As FrmPartnersuche = CType(d, FrmPartnersuche)
                      search.txtSuche.Text = "Muster"
                      search.Button1.PerformClick()
-                     found = GridValues(search.DokList, "nrpar00")
-                     search.DokList.CurrentCell = search.DokList.Rows(1).Cells(0)
+                     found = GridValues(search.PartnerList, "nrpar00")
+                     search.PartnerList.CurrentCell = search.PartnerList.Rows(1).Cells(0)
                      search.Button2.PerformClick()
                  End Sub)
         sa.Button3.PerformClick()

@@ -90,7 +90,7 @@ Public Class PrintTests
         fMehrfachdruck.DruckAnfrage(docs, New Collection)
         Assert.True(WaitFor(Function() SpoolerRows().Count(Function(r) r.EndsWith(READY)) = 2))
         Dim expected As New List(Of String)
-        For Each item As MenuItem In {fMehrfachdruck.mnuAnzeige, fMehrfachdruck.mnuDurck}
+        For Each item As MenuItem In {fMehrfachdruck.mnuAnzeige, fMehrfachdruck.mnuDruck}
             SpoolerMenu(0)
             Assert.True(item.Enabled)
             Dim job As Integer = CInt(fMehrfachdruck.lvDruckauftraege.Items(0).SubItems(0).Text)
@@ -115,14 +115,14 @@ Public Class PrintTests
         Assert.True(WaitFor(Function() SpoolerRows().SequenceEqual({"Cold-Druck|1|" & READY})))
 
         SpoolerMenu(0)
-        fMehrfachdruck.nmuRefresh.PerformClick()
+        fMehrfachdruck.mnuRefresh.PerformClick()
         Assert.True(WaitFor(Function() SpoolerRows().Count(Function(r) r = "Cold-Druck|1|" & READY) = 2))
         Dim files As String() = IO.Directory.GetFiles(dir, "*.pdf")
         Assert.Equal(2, files.Length)
         Assert.All(files, Sub(f) Assert.Contains("DokumentId: C2005-0002", PdfText(f)))
 
         SpoolerMenu(0)
-        fMehrfachdruck.nmuDelete.PerformClick()
+        fMehrfachdruck.mnuDelete.PerformClick()
         Assert.True(WaitFor(Function() SpoolerRows().Length = 1))
         Quit(main)
     End Sub
@@ -140,7 +140,7 @@ Public Class PrintTests
         Assert.True(WaitFor(Function() SpoolerRows().Contains("Cold-Druck|1|" & READY)))
 
         SpoolerMenu(Array.IndexOf(SpoolerRows(), "Cold-Druck|1|Fehler beim Drucken"))
-        fMehrfachdruck.nmuRefresh.PerformClick()
+        fMehrfachdruck.mnuRefresh.PerformClick()
         Assert.True(WaitFor(Function() SpoolerRows().SequenceEqual({"Cold-Druck|1|" & READY, "Cold-Druck|1|" & READY})))
         Quit(main)
     End Sub
