@@ -34,7 +34,6 @@ Public Class frmMD
         scoCommand.Parameters.Add(New SqlParameter("@bps", SqlDbType.VarChar, 8000, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, bps))
         scoCommand.Parameters.Add(New SqlParameter("@doktypes", SqlDbType.VarChar, 8000, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, doktypes))
 
-        scoCommand.CommandType = CommandType.StoredProcedure
         Dim Table As New DataTable
         Dim SqlSelAdapter As New SqlDataAdapter(scoCommand)
 
@@ -64,7 +63,7 @@ Public Class frmMD
                     bps = Me.ListBox1.Items(ZE)
                 Else
                     If Me.ListBox1.Items(ZE) IsNot DBNull.Value Then
-                        If CStr(Me.ListBox1.Items(ZE)).ToString <> "" Then
+                        If CStr(Me.ListBox1.Items(ZE)) <> "" Then
                             bps = bps & ";" & Me.ListBox1.Items(ZE)
                         End If
                     End If
@@ -75,15 +74,14 @@ Public Class frmMD
                     doktypes = Me.ListBox2.Items(ZE)
                 Else
                     If Me.ListBox2.Items(ZE) IsNot DBNull.Value Then
-                        If CStr(Me.ListBox2.Items(ZE)).ToString <> "" Then
+                        If CStr(Me.ListBox2.Items(ZE)) <> "" Then
                             doktypes = doktypes & ";" & Me.ListBox2.Items(ZE)
                         End If
                     End If
                 End If
             Next
 
-            Dim Table As New DataTable
-            Table = Generic_Select(bps, doktypes)
+            Dim Table As DataTable = Generic_Select(bps, doktypes)
 
             ' Clears the previous binding before the new table is attached.
             Me.DokList.DataSource = Nothing
@@ -127,7 +125,7 @@ Public Class frmMD
 
         ' Number of progress steps is whole batches plus one for the remainder, e.g. 25 documents
         ' with Packagegroesse 10 give 2 + 1 = 3.
-        Dim anz As Integer = CType(System.Math.Truncate(Print_Indizes.Count / Packagegroesse), Integer)
+        Dim anz As Integer = System.Math.Truncate(Print_Indizes.Count / Packagegroesse)
 
         anz = anz + 1
 

@@ -327,12 +327,9 @@ Public Class frmMehrfachdruck
             Me.UpdateCollection(i, enum_MehrfachdruckFeld.Status, "Cold-Dokument anfordern")
 
             Dim myRemoteObj As EDKB07Verarbeitung.EDKB07Verarbeitung.IEDKB07
-            Dim EDKB02 As Object = New Object
 
-            EDKB02 = Activator.GetObject(GetType(EDKB07Verarbeitung.EDKB07Verarbeitung.IEDKB07), _
+            myRemoteObj = Activator.GetObject(GetType(EDKB07Verarbeitung.EDKB07Verarbeitung.IEDKB07), _
             Configuration.ConfigurationSettings.AppSettings("RemoteObjUrl"))
-
-            myRemoteObj = EDKB02
             Try
                 ' ListDokumentFile is filled by the call (ByRef) and written as a byte array.
                 myRemoteObj.GetColdMehrfachDruck(Globals.tgnummer, i, DokumentDaten, ListDokumentFile)
@@ -477,12 +474,8 @@ Public Class frmMehrfachdruck
     ''' </summary>
     Private Function GetDataFromColl(ByVal OrgColl As Hashtable, ByVal JobID As Integer) As Collection
         Try
-            Dim htTmp As Hashtable
-
-
             Dim objDict As clsSpooler_Data
             Dim objEntry As DictionaryEntry
-            htTmp = OrgColl
 
             Dim objEnum As IDictionaryEnumerator = CType(Globals._HashDruckanzeige.Clone(), Hashtable).GetEnumerator
             While objEnum.MoveNext()
@@ -503,12 +496,8 @@ Public Class frmMehrfachdruck
     ''' </summary>
     Private Function GetDateiNameFromColl(ByVal OrgColl As Hashtable, ByVal JobID As Integer) As String
         Try
-            Dim htTmp As Hashtable
-
-
             Dim objDict As clsSpooler_Data
             Dim objEntry As DictionaryEntry
-            htTmp = OrgColl
 
             Dim objEnum As IDictionaryEnumerator = CType(Globals._HashDruckanzeige.Clone(), Hashtable).GetEnumerator
             While objEnum.MoveNext()
@@ -563,7 +552,6 @@ Public Class frmMehrfachdruck
             Dim colColdData As Collection
             Dim colOfficeData As Collection
 
-            colColdData = New Collection
             colOfficeData = New Collection
 
             colColdData = GetDataFromColl(Globals._HashDruckanzeige, CInt(lvDruckauftraege.Items(m_MenuEintrag).SubItems(0).Text))
@@ -601,13 +589,7 @@ Public Class frmMehrfachdruck
         Try
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Dim PDFPRN As clsPDF_print_show
-            Dim tmpData As Collection
-            Dim tmpColOffice As Collection
             Dim tmpDateiname As String
-
-
-            tmpData = New Collection
-            tmpColOffice = New Collection
 
             i = CInt(lvDruckauftraege.Items(m_MenuEintrag).SubItems(0).Text)
             tmpDateiname = GetDateiNameFromColl(Globals._HashDruckanzeige, i)
@@ -639,13 +621,7 @@ Public Class frmMehrfachdruck
         Try
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Dim PDFPRN As clsPDF_print_show
-            Dim tmpData As Collection
-            Dim tmpColOffice As Collection
             Dim tmpDateiname As String
-
-
-            tmpData = New Collection
-            tmpColOffice = New Collection
 
             i = CInt(lvDruckauftraege.Items(m_MenuEintrag).SubItems(0).Text)
             tmpDateiname = GetDateiNameFromColl(Globals._HashDruckanzeige, i)

@@ -41,7 +41,6 @@ Public Class Form1
         scmd.Parameters.Add(New SqlParameter("@jvon", SqlDbType.Int, 4, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, jvon))
         scmd.Parameters.Add(New SqlParameter("@jbis", SqlDbType.Int, 4, ParameterDirection.Input, True, 10, 0, "", DataRowVersion.Proposed, jbis))
 
-        scmd.CommandType = CommandType.StoredProcedure
         Dim oDA As SqlDataAdapter
         Dim myDT As New DataTable
         oDA = New SqlDataAdapter(scmd)
@@ -58,8 +57,7 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
-            Dim mydt As New DataTable
-            mydt = Generic_Select()
+            Dim mydt As DataTable = Generic_Select()
             ' Clearing the source first makes the grid drop the old binding before the new table
             ' is set.
             DokList.DataSource = Nothing

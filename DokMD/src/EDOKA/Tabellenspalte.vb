@@ -1,6 +1,5 @@
 Option Explicit On
 Imports System.Windows.Forms
-Imports DokMD.br
 
 Namespace EDOKA
 ''' <summary>
