@@ -699,7 +699,7 @@ Public Class frmMehrfachdruck
 
             cmd.Parameters.Add( _
             New SqlClient.SqlParameter("@host", SqlDbType.Int, 4, ParameterDirection.Input, True, _
-            10, 0, "", DataRowVersion.Proposed, 1))
+            10, 0, "", DataRowVersion.Proposed, host))
 
             cmd.Parameters.Add( _
             New SqlClient.SqlParameter("@partnernr", SqlDbType.VarChar, 10, ParameterDirection.Input, True, _
